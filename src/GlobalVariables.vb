@@ -35,11 +35,11 @@ Public Module GlobalVariables
     Private Event PropertyChanged As PropertyChangedHandler
 
     ' ----------------------------------------------------------------------
-    Friend Function SetIfChanged(Of T)(value As T, ByRef newValue As T) As Boolean
+    Friend Function SetIfChanged(Of T)(value As T, ByRef storage As T) As Boolean
         ' Default comparer treats Nothing as equal to Nothing and compares strings
         ' case-sensitively, so "abc" to "ABC" counts as a change.
-        If Not EqualityComparer(Of T).Default.Equals(value, newValue) Then
-            newValue = value
+        If Not EqualityComparer(Of T).Default.Equals(value, storage) Then
+            storage = value
             Return True
         Else
             Return False
